@@ -56,8 +56,7 @@ Public Class Hauptfenster
             s.StopBits = StopBits.One
 
             s.Open()
-            ' ReadTimeout is not set here, so ReadLine keeps the default infinite timeout and
-            ' waits until a line arrives.
+            s.ReadTimeout = 1000
             s.Write("getDescription" & vbCr)
             Try
                 txt_Version.Text = Format(s.ReadLine, "")
@@ -90,12 +89,10 @@ Public Class Hauptfenster
         End If
     End Sub
     Private Sub cmd_Start_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_son.Click
-        ' The port name used to build this port is the one stored by an earlier handler, not the
-        ' name read just below.
-        Dim s As SerialPort = New SerialPort(COMPortname)
         If Not cb_COMAuswahl.Text = Nothing Then
             'define the new comport name ***************************************************
             COMPortname = cb_COMAuswahl.Text
+            Dim s As SerialPort = New SerialPort(COMPortname)
 
             s.BaudRate = "9600"
             s.DataBits = "8"
@@ -145,8 +142,8 @@ Public Class Hauptfenster
                 End If
 
             End If
+            s.Close()
         End If
-        s.Close()
     End Sub
     Private Sub cb_COMAuswahl_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cb_COMAuswahl.SelectedIndexChanged
         If Not cb_COMAuswahl.Text = Nothing Then
@@ -172,8 +169,7 @@ Public Class Hauptfenster
             End Try
 
 
-            ' This is the only handler that sets a one-second timeout; in the others the
-            ' TimeoutException catch blocks never fire, because ReadLine waits indefinitely there.
+            ' Every handler that reads a reply waits one second for it.
             s.ReadTimeout = 1000
             s.Write("getDescription" & vbCr)
             Try
@@ -280,6 +276,7 @@ Public Class Hauptfenster
             cmd_eco_Mode.Enabled = True
             cmd_reset.Enabled = True
             cmd_get_Error_List.Enabled = True
+            CommandMode = 1
             s.Close()
         End If
     End Sub
@@ -325,6 +322,7 @@ Public Class Hauptfenster
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
             s.Open()
+            s.ReadTimeout = 1000
             s.Write("getShakeActualSpeed" & vbCr)
             Try
                 txt_act_speed.Text = s.ReadLine
@@ -366,6 +364,7 @@ Public Class Hauptfenster
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
             s.Open()
+            s.ReadTimeout = 1000
             s.Write("reset" & vbCr)
             Try
                 txt_advanced_Answer.Text = Format(s.ReadLine, "")
@@ -389,6 +388,7 @@ Public Class Hauptfenster
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
             s.Open()
+            s.ReadTimeout = 1000
             ' While eco mode is on, the shaking controls are disabled. One reply line is read
             ' after either command.
             If cmd_eco_Mode.Text = "ECO Mode ON" Then
@@ -433,6 +433,7 @@ Public Class Hauptfenster
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
             s.Open()
+            s.ReadTimeout = 1000
             ' The text is sent exactly as typed with a carriage return appended, and only the
             ' first reply line is shown.
             s.Write(txt_send_command.Text & vbCr)
@@ -460,6 +461,7 @@ Public Class Hauptfenster
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
             s.Open()
+            s.ReadTimeout = 1000
             s.Write("getTempActual" & vbCr)
             Try
                 txt_actual_Temp.Text = s.ReadLine
@@ -482,6 +484,7 @@ Public Class Hauptfenster
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
             s.Open()
+            s.ReadTimeout = 1000
             s.Write("getErrorList" & vbCr)
             Try
                 txt_advanced_Answer.Text = Format(s.ReadLine, "")
@@ -531,6 +534,7 @@ Public Class Hauptfenster
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
             s.Open()
+            s.ReadTimeout = 1000
             ' CommandMode 1 selects the long command and 2 the short "A" form, with the same value
             ' appended.
             If CommandMode = 1 Then
