@@ -13,7 +13,7 @@ Module ShakerStandIn
         {"getShakeMaxRpm", "3000.0"}, {"getTempMax", "99.0"}}
     ReadOnly Unavailable As New List(Of String)
     Dim Speed, TempSetpoint As Double
-    Dim Shaking, Heating, EcoMode As Boolean
+    Dim Shaking, Heating As Boolean
     Dim RuntimeEnd As Date
     Dim ElmState As String = "locked"
     Dim LifterState As String = "down"
@@ -71,9 +71,8 @@ Module ShakerStandIn
             Case "getElmState" : Return ElmState
             Case "getLifterState" : Return LifterState
             Case "getErrorList" : Return If(Errors.Count = 0, "no errors", String.Join("; ", Errors))
-            Case "setEcoMode", "leaveEcoMode"
-                EcoMode = (name = "setEcoMode")
-                Return If(EcoMode, "eco mode on", "eco mode off")
+            Case "setEcoMode" : Return "eco mode on"
+            Case "leaveEcoMode" : Return "eco mode off"
             Case "reset"
                 Shaking = False : Heating = False : RuntimeEnd = Date.MinValue : Errors.Clear()
                 Return "reset done"
