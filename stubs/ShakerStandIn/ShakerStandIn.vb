@@ -35,9 +35,10 @@ Module ShakerStandIn
                 line.Append(ChrW(b))
                 Continue Do
             End If
-            Console.Error.WriteLine(line.ToString())
-            Dim reply As String = Answer(line.ToString())
+            Dim command As String = line.ToString()
             line.Clear()
+            Console.Error.WriteLine(command)
+            Dim reply As String = Answer(command)
             If reply IsNot Nothing Then
                 Dim bytes() As Byte = Text.Encoding.ASCII.GetBytes(reply & vbLf)
                 output.Write(bytes, 0, bytes.Length)

@@ -91,6 +91,21 @@ Public Class HauptfensterTests
         Return text
     End Function
 
+    ''' <summary>
+    ''' Clicks a two-state button twice: the first click sends the first command, shows the first text
+    ''' and disables Shake Start; the second sends the second command, shows the second text and enables it.
+    ''' </summary>
+    Private Sub AssertTogglesAndHoldsShaking(ByVal button As Button, ByVal firstCommand As String, ByVal firstText As String, ByVal secondCommand As String, ByVal secondText As String)
+        Click(button)
+        AssertSent(firstCommand)
+        Assert.Equal(firstText, button.Text)
+        Assert.False(window.cmd_son.Enabled)
+        Click(button)
+        AssertSent(secondCommand)
+        Assert.Equal(secondText, button.Text)
+        Assert.True(window.cmd_son.Enabled)
+    End Sub
+
     Private Function DeviceControls() As Control()
         Return {window.cb_rpm, window.cmd_son, window.cb_Temp, window.cmd_ton, window.cmd_elmUnlock, window.cmd_ShakeGoHome,
                 window.cmd_reset, window.txt_ACC, window.txt_runtime, window.cmd_shake_with_runtime, window.cmd_Lift_Up_Down,
@@ -186,14 +201,7 @@ Public Class HauptfensterTests
     <Fact>
     Public Sub Elm_unlock_and_lock()
         Connect()
-        Click(window.cmd_elmUnlock)
-        AssertSent("setElmUnlockPos")
-        Assert.Equal("elm Lock", window.cmd_elmUnlock.Text)
-        Assert.False(window.cmd_son.Enabled)
-        Click(window.cmd_elmUnlock)
-        AssertSent("setElmLockPos")
-        Assert.Equal("elm Unlock", window.cmd_elmUnlock.Text)
-        Assert.True(window.cmd_son.Enabled)
+        AssertTogglesAndHoldsShaking(window.cmd_elmUnlock, "setElmUnlockPos", "elm Lock", "setElmLockPos", "elm Unlock")
     End Sub
 
     <Fact>
@@ -231,14 +239,7 @@ Public Class HauptfensterTests
     <Fact>
     Public Sub Lift_up_and_down()
         Connect()
-        Click(window.cmd_Lift_Up_Down)
-        AssertSent("setLifterUpPos")
-        Assert.Equal("Lift Down", window.cmd_Lift_Up_Down.Text)
-        Assert.False(window.cmd_son.Enabled)
-        Click(window.cmd_Lift_Up_Down)
-        AssertSent("setLifterDownPos")
-        Assert.Equal("Lift Up", window.cmd_Lift_Up_Down.Text)
-        Assert.True(window.cmd_son.Enabled)
+        AssertTogglesAndHoldsShaking(window.cmd_Lift_Up_Down, "setLifterUpPos", "Lift Down", "setLifterDownPos", "Lift Up")
     End Sub
 
     <Fact>
