@@ -10,6 +10,18 @@ Imports System.Reflection
 Public Class Hauptfenster
     Dim COMPortname As String
     Dim CommandMode As String
+    ''' <summary>
+    ''' Opens the port; where it is gone or fails with an I/O error, says so and gives False.
+    ''' </summary>
+    Private Function OpenPort(ByVal s As SerialPort) As Boolean
+        Try
+            s.Open()
+        Catch ex As IO.IOException
+            MsgBox("The Com Port could not be opened.", vbExclamation)
+            Return False
+        End Try
+        Return True
+    End Function
     Private Sub Hauptfenster_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         For Each sp As String In My.Computer.Ports.SerialPortNames ' Add the existing COM Ports to the list
@@ -55,7 +67,7 @@ Public Class Hauptfenster
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
 
-            s.Open()
+            If Not OpenPort(s) Then Return
             s.ReadTimeout = 1000
             s.Write("getDescription" & vbCr)
             Try
@@ -81,7 +93,7 @@ Public Class Hauptfenster
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
-            s.Open()
+            If Not OpenPort(s) Then Return
             ' Sends the setpoint on every change, e.g. 1200 gives "ssts1200"; ThousandsSeparator
             ' only affects the display, not Value.
             s.Write("ssts" & Format(cb_rpm.Value, "") & vbCr)
@@ -99,7 +111,7 @@ Public Class Hauptfenster
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
-            s.Open()
+            If Not OpenPort(s) Then Return
 
             ' schön warte selbst grad 1 sek
             s.Write("setShakeAcceleration" & Format(txt_ACC.Value, "") & vbCr)
@@ -157,13 +169,16 @@ Public Class Hauptfenster
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
-            ' Only UnauthorizedAccessException is caught, which is what Open raises when the port
-            ' is already in use.
+            ' Open raises UnauthorizedAccessException when the port is already in use, and
+            ' IOException when it is gone or fails to open.
             Try
                 s.Open()
             Catch ex As UnauthorizedAccessException
                 s.Close()
                 MsgBox("The Com Port is already open or blocked by another application.", vbExclamation)
+                Return
+            Catch ex As IO.IOException
+                MsgBox("The Com Port could not be opened.", vbExclamation)
                 Return
 
             End Try
@@ -291,7 +306,7 @@ Public Class Hauptfenster
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
-            s.Open()
+            If Not OpenPort(s) Then Return
             ' While the lock is unlocked, start, homing and timed shake stay disabled until it is
             ' locked again.
             If cmd_elmUnlock.Text = "elm Unlock" Then
@@ -321,7 +336,7 @@ Public Class Hauptfenster
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
-            s.Open()
+            If Not OpenPort(s) Then Return
             s.ReadTimeout = 1000
             s.Write("getShakeActualSpeed" & vbCr)
             Try
@@ -345,7 +360,7 @@ Public Class Hauptfenster
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
-            s.Open()
+            If Not OpenPort(s) Then Return
             s.Write("sgh" & vbCr)
             s.Close()
             If cmd_elmUnlock.Text <> "elm not available" Then
@@ -363,7 +378,7 @@ Public Class Hauptfenster
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
-            s.Open()
+            If Not OpenPort(s) Then Return
             s.ReadTimeout = 1000
             s.Write("reset" & vbCr)
             Try
@@ -387,7 +402,7 @@ Public Class Hauptfenster
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
-            s.Open()
+            If Not OpenPort(s) Then Return
             s.ReadTimeout = 1000
             ' While eco mode is on, the shaking controls are disabled. One reply line is read
             ' after either command.
@@ -432,7 +447,7 @@ Public Class Hauptfenster
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
-            s.Open()
+            If Not OpenPort(s) Then Return
             s.ReadTimeout = 1000
             ' The text is sent exactly as typed with a carriage return appended, and only the
             ' first reply line is shown.
@@ -460,7 +475,7 @@ Public Class Hauptfenster
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
-            s.Open()
+            If Not OpenPort(s) Then Return
             s.ReadTimeout = 1000
             s.Write("getTempActual" & vbCr)
             Try
@@ -483,7 +498,7 @@ Public Class Hauptfenster
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
-            s.Open()
+            If Not OpenPort(s) Then Return
             s.ReadTimeout = 1000
             s.Write("getErrorList" & vbCr)
             Try
@@ -508,7 +523,7 @@ Public Class Hauptfenster
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
-            s.Open()
+            If Not OpenPort(s) Then Return
             ' The emergency stop is sent only while the button text says shaking is running;
             ' otherwise the port is opened and closed with nothing written.
             If cmd_son.Text = "Shake Stop" Then
@@ -533,7 +548,7 @@ Public Class Hauptfenster
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
-            s.Open()
+            If Not OpenPort(s) Then Return
             s.ReadTimeout = 1000
             ' CommandMode 1 selects the long command and 2 the short "A" form, with the same value
             ' appended.
@@ -563,7 +578,7 @@ Public Class Hauptfenster
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
-            s.Open()
+            If Not OpenPort(s) Then Return
             ' A timed shake only starts when continuous shaking is off. Acceleration, speed and
             ' runtime are sent in that order with 100 ms gaps.
             If cmd_son.Text = "Shake Start" Then
@@ -601,7 +616,7 @@ Public Class Hauptfenster
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
-            s.Open()
+            If Not OpenPort(s) Then Return
             If CommandMode = 1 Then
                 s.Write("setShakeAcceleration" & Format(txt_ACC.Value, "") & vbCr)
             ElseIf CommandMode = 2 Then
@@ -636,7 +651,7 @@ Public Class Hauptfenster
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
-            s.Open()
+            If Not OpenPort(s) Then Return
             If cmd_ton.Text = "Temp Start" Then
                 ' The setpoint is sent ×10, e.g. 25 gives "stt250". Setpoint and start are 100 ms
                 ' apart.
@@ -669,7 +684,7 @@ Public Class Hauptfenster
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
-            s.Open()
+            If Not OpenPort(s) Then Return
             s.Write("stt" & Format(cb_Temp.Value * 10, "") & vbCr)
             s.Close()
         End If
@@ -684,7 +699,7 @@ Public Class Hauptfenster
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
-            s.Open()
+            If Not OpenPort(s) Then Return
             If cmd_Lift_Up_Down.Text = "Lift Up" Then
                 s.Write("setLifterUpPos" & vbCr)
                 cmd_Lift_Up_Down.Text = "Lift Down"

@@ -7,6 +7,7 @@ Public Class HauptfensterTests
     Implements IDisposable
     Const Port As String = "/dev/ttyUSB0"
     Const NoAnswer As String = "The Shaker is not answering. Maybe it is not connected."
+    Const PortGone As String = "The Com Port could not be opened."
     ReadOnly received As New List(Of String)
     Dim device As Process
     Dim window As Hauptfenster
@@ -36,12 +37,17 @@ Public Class HauptfensterTests
         window.cb_COMAuswahl.SelectedItem = Port
     End Sub
 
+    ''' <summary>Takes the device off the port, as pulling its cable does: socat removes the port.</summary>
+    Private Sub StopDevice()
+        Process.Start("kill", device.Id.ToString()).WaitForExit()
+        device.WaitForExit(5000)
+        device = Nothing
+        Assert.True(Wait(Function() Not IO.File.Exists(Port)))
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         If window IsNot Nothing Then window.Dispose()
-        If device IsNot Nothing Then
-            Process.Start("kill", device.Id.ToString()).WaitForExit()
-            device.WaitForExit(5000)
-        End If
+        If device IsNot Nothing Then StopDevice()
     End Sub
 
     ''' <summary>Lets the window handle its events until the condition holds, for the given seconds at most.</summary>
@@ -86,8 +92,11 @@ Public Class HauptfensterTests
                                     Next
                                 End Sub
         closer.Start()
-        action()
-        closer.Dispose()
+        Try
+            action()
+        Finally
+            closer.Dispose()
+        End Try
         Return text
     End Function
 
@@ -145,11 +154,27 @@ Public Class HauptfensterTests
     End Sub
 
     <Fact>
-    Public Sub Detection_of_a_silent_device_says_so_and_keeps_the_controls_disabled()
+    Public Sub Detection_of_a_silent_device_or_a_gone_port_says_so_and_keeps_the_controls_disabled()
         StartDevice("""EXEC:sleep 60""")
         Open()
         Assert.Equal(NoAnswer, MessageOf(Sub() window.cb_COMAuswahl.SelectedItem = Port))
         Assert.All(DeviceControls(), Sub(control) Assert.False(control.Enabled, control.Name))
+        StopDevice()
+        window.cb_COMAuswahl.SelectedIndex = -1
+        Assert.Equal(PortGone, MessageOf(Sub() window.cb_COMAuswahl.SelectedItem = Port))
+    End Sub
+
+    <Fact>
+    Public Sub Each_control_says_so_when_the_port_is_gone()
+        Connect()
+        StopDevice()
+        For Each button As Button In {window.cmd_son, window.cmd_ShakeGoHome, window.cmd_elmUnlock, window.cmd_shake_with_runtime, window.cmd_Lift_Up_Down,
+                                      window.cmd_ton, window.cmd_send_command, window.cmd_reset, window.cmd_eco_Mode, window.cmd_get_Error_List}
+            Assert.Equal(PortGone, MessageOf(Sub() Click(button)))
+        Next
+        Assert.Equal(PortGone, MessageOf(Sub() window.cb_rpm.Value = 1200))
+        Assert.Equal(PortGone, MessageOf(Sub() window.txt_ACC.Value = 3))
+        Assert.Equal(PortGone, MessageOf(Sub() window.cb_Temp.Value = 37))
     End Sub
 
     <Fact>
@@ -234,6 +259,22 @@ Public Class HauptfensterTests
         AssertSent("toff")
         Assert.Equal("Temp Start", window.cmd_ton.Text)
         Assert.Equal("", window.txt_actual_Temp.Text)
+    End Sub
+
+    <Fact>
+    Public Sub Temp_poll_says_so_when_the_device_stops_answering_and_when_its_port_is_gone()
+        Connect()
+        Click(window.cmd_ton)
+        Assert.True(Wait(Function() window.txt_actual_Temp.Text = "25.0"))
+        ' One tick at a time, as the timer gives them: a message box opened by a tick that fires in
+        ' DoEvents does not close under Mono.
+        window.TimerTemp.Stop()
+        Dim tick As Action = Sub() GetType(Timer).GetMethod("OnTick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(window.TimerTemp, {EventArgs.Empty})
+        StopDevice()
+        StartDevice("""EXEC:sleep 60""")
+        Assert.Equal(NoAnswer, MessageOf(tick))
+        StopDevice()
+        Assert.Equal(PortGone, MessageOf(tick))
     End Sub
 
     <Fact>
