@@ -169,16 +169,13 @@ Public Class Hauptfenster
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
-            ' Open raises UnauthorizedAccessException when the port is already in use, and
-            ' IOException when it is gone or fails to open.
+            ' Open raises UnauthorizedAccessException when the port is already in use; OpenPort
+            ' itself says so when the port is gone or fails to open.
             Try
-                s.Open()
+                If Not OpenPort(s) Then Return
             Catch ex As UnauthorizedAccessException
                 s.Close()
                 MsgBox("The Com Port is already open or blocked by another application.", vbExclamation)
-                Return
-            Catch ex As IO.IOException
-                MsgBox("The Com Port could not be opened.", vbExclamation)
                 Return
 
             End Try
