@@ -54,7 +54,7 @@ Public Class Hauptfenster
         txt_SWVersion.Text = "Version:" + My.Application.Info.Version.ToString
 
     End Sub
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComPort_öffnen.Click
+    Private Sub ComPort_öffnen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComPort_öffnen.Click
         If Not cb_COMAuswahl.Text = Nothing Then
 
             'define the new comport name ***************************************************
@@ -83,7 +83,7 @@ Public Class Hauptfenster
             MsgBox("There is no COM Port choosed.", vbExclamation)
         End If
     End Sub
-    Private Sub Drehzahl_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cb_rpm.ValueChanged
+    Private Sub cb_rpm_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cb_rpm.ValueChanged
         If Not cb_COMAuswahl.Text = Nothing Then
             COMPortname = cb_COMAuswahl.Text
             Dim s As SerialPort = New SerialPort(COMPortname)
@@ -100,7 +100,7 @@ Public Class Hauptfenster
             s.Close()
         End If
     End Sub
-    Private Sub cmd_Start_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_son.Click
+    Private Sub cmd_son_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_son.Click
         If Not cb_COMAuswahl.Text = Nothing Then
             'define the new comport name ***************************************************
             COMPortname = cb_COMAuswahl.Text
@@ -292,7 +292,7 @@ Public Class Hauptfenster
             s.Close()
         End If
     End Sub
-    Private Sub cb_elmLock_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_elmUnlock.Click
+    Private Sub cmd_elmUnlock_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_elmUnlock.Click
         If Not cb_COMAuswahl.Text = Nothing Then
 
             COMPortname = cb_COMAuswahl.Text
@@ -323,7 +323,7 @@ Public Class Hauptfenster
             s.Close()
         End If
     End Sub
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GetActualSpeed_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If Not cb_COMAuswahl.Text = Nothing Then
             COMPortname = cb_COMAuswahl.Text
             Dim s As SerialPort = New SerialPort(COMPortname)
@@ -510,7 +510,7 @@ Public Class Hauptfenster
             s.Close()
         End If
     End Sub
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_EOff.Click
+    Private Sub cmd_EOff_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_EOff.Click
         If Not cb_COMAuswahl.Text = Nothing Then
             COMPortname = cb_COMAuswahl.Text
             Dim s As SerialPort = New SerialPort(COMPortname)
@@ -565,7 +565,7 @@ Public Class Hauptfenster
             s.Close()
         End If
     End Sub
-    Private Sub cdm_shake_with_runtime_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_shake_with_runtime.Click
+    Private Sub cmd_shake_with_runtime_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_shake_with_runtime.Click
         If Not cb_COMAuswahl.Text = Nothing Then
             COMPortname = cb_COMAuswahl.Text
             Dim s As SerialPort = New SerialPort(COMPortname)
