@@ -1,6 +1,5 @@
 Imports System.IO.Ports
 Imports System.Threading
-Imports System.Reflection
 ''' <summary>
 ''' Each handler opens a fresh SerialPort on the port named in cb_COMAuswahl, sends its commands and
 ''' closes it again, so no connection is held between events. Every command ends with a carriage
@@ -27,9 +26,6 @@ Public Class Hauptfenster
         For Each sp As String In My.Computer.Ports.SerialPortNames ' Add the existing COM Ports to the list
             cb_COMAuswahl.Items.Add(sp)
         Next
-        For Each sp As String In System.IO.Ports.SerialPort.GetPortNames()
-            Dim s As SerialPort = New SerialPort(sp)
-        Next
         
         ' Device controls stay disabled until a port is picked and answers in
         ' cb_COMAuswahl_SelectedIndexChanged, which enables them to match the reported limits.
@@ -50,7 +46,6 @@ Public Class Hauptfenster
         cmd_reset.Enabled = False
         cmd_get_Error_List.Enabled = False
         'Zeigt die richtige comversion am Start an 
-        Dim Idiot As System.Version = System.Reflection.Assembly.GetExecutingAssembly().GetName.Version
         txt_SWVersion.Text = "Version:" + My.Application.Info.Version.ToString
 
     End Sub
