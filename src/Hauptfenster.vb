@@ -56,8 +56,8 @@ Public Class Hauptfenster
             COMPortname = cb_COMAuswahl.Text
             Dim s As SerialPort = New SerialPort(COMPortname)
 
-            s.BaudRate = "9600"
-            s.DataBits = "8"
+            s.BaudRate = 9600
+            s.DataBits = 8
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
@@ -83,8 +83,8 @@ Public Class Hauptfenster
             COMPortname = cb_COMAuswahl.Text
             Dim s As SerialPort = New SerialPort(COMPortname)
 
-            s.BaudRate = "9600"
-            s.DataBits = "8"
+            s.BaudRate = 9600
+            s.DataBits = 8
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
@@ -101,8 +101,8 @@ Public Class Hauptfenster
             COMPortname = cb_COMAuswahl.Text
             Dim s As SerialPort = New SerialPort(COMPortname)
 
-            s.BaudRate = "9600"
-            s.DataBits = "8"
+            s.BaudRate = 9600
+            s.DataBits = 8
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
@@ -159,8 +159,8 @@ Public Class Hauptfenster
             COMPortname = cb_COMAuswahl.Text
             Dim s As SerialPort = New SerialPort(COMPortname)
 
-            s.BaudRate = "9600"
-            s.DataBits = "8"
+            s.BaudRate = 9600
+            s.DataBits = 8
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
@@ -242,7 +242,7 @@ Public Class Hauptfenster
                 cb_Temp.Maximum = tempSplit(0)
                 ' Heating controls are enabled only when the reported maximum is exactly 99; any
                 ' other value keeps them disabled.
-                If cb_Temp.Maximum = "99" Then
+                If cb_Temp.Maximum = 99 Then
                     cb_Temp.Enabled = True
                     cmd_ton.Enabled = True
                 End If
@@ -293,8 +293,8 @@ Public Class Hauptfenster
             COMPortname = cb_COMAuswahl.Text
             Dim s As SerialPort = New SerialPort(COMPortname)
 
-            s.BaudRate = "9600"
-            s.DataBits = "8"
+            s.BaudRate = 9600
+            s.DataBits = 8
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
@@ -323,8 +323,8 @@ Public Class Hauptfenster
             COMPortname = cb_COMAuswahl.Text
             Dim s As SerialPort = New SerialPort(COMPortname)
 
-            s.BaudRate = "9600"
-            s.DataBits = "8"
+            s.BaudRate = 9600
+            s.DataBits = 8
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
@@ -347,8 +347,8 @@ Public Class Hauptfenster
             COMPortname = cb_COMAuswahl.Text
             Dim s As SerialPort = New SerialPort(COMPortname)
 
-            s.BaudRate = "9600"
-            s.DataBits = "8"
+            s.BaudRate = 9600
+            s.DataBits = 8
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
@@ -365,8 +365,8 @@ Public Class Hauptfenster
             COMPortname = cb_COMAuswahl.Text
             Dim s As SerialPort = New SerialPort(COMPortname)
 
-            s.BaudRate = "9600"
-            s.DataBits = "8"
+            s.BaudRate = 9600
+            s.DataBits = 8
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
@@ -389,8 +389,8 @@ Public Class Hauptfenster
             COMPortname = cb_COMAuswahl.Text
             Dim s As SerialPort = New SerialPort(COMPortname)
 
-            s.BaudRate = "9600"
-            s.DataBits = "8"
+            s.BaudRate = 9600
+            s.DataBits = 8
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
@@ -434,8 +434,8 @@ Public Class Hauptfenster
             COMPortname = cb_COMAuswahl.Text
             Dim s As SerialPort = New SerialPort(COMPortname)
 
-            s.BaudRate = "9600"
-            s.DataBits = "8"
+            s.BaudRate = 9600
+            s.DataBits = 8
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
@@ -462,8 +462,8 @@ Public Class Hauptfenster
         If Not cb_COMAuswahl.Text = Nothing And cmd_ton.Text = "Temp Stop" Then
             COMPortname = cb_COMAuswahl.Text
             Dim s As SerialPort = New SerialPort(COMPortname)
-            s.BaudRate = "9600"
-            s.DataBits = "8"
+            s.BaudRate = 9600
+            s.DataBits = 8
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
@@ -485,8 +485,8 @@ Public Class Hauptfenster
             COMPortname = cb_COMAuswahl.Text
             Dim s As SerialPort = New SerialPort(COMPortname)
 
-            s.BaudRate = "9600"
-            s.DataBits = "8"
+            s.BaudRate = 9600
+            s.DataBits = 8
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
@@ -510,8 +510,8 @@ Public Class Hauptfenster
             COMPortname = cb_COMAuswahl.Text
             Dim s As SerialPort = New SerialPort(COMPortname)
 
-            s.BaudRate = "9600"
-            s.DataBits = "8"
+            s.BaudRate = 9600
+            s.DataBits = 8
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
@@ -535,8 +535,8 @@ Public Class Hauptfenster
             COMPortname = cb_COMAuswahl.Text
             Dim s As SerialPort = New SerialPort(COMPortname)
 
-            s.BaudRate = "9600"
-            s.DataBits = "8"
+            s.BaudRate = 9600
+            s.DataBits = 8
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
@@ -565,8 +565,8 @@ Public Class Hauptfenster
             COMPortname = cb_COMAuswahl.Text
             Dim s As SerialPort = New SerialPort(COMPortname)
 
-            s.BaudRate = "9600"
-            s.DataBits = "8"
+            s.BaudRate = 9600
+            s.DataBits = 8
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
@@ -603,8 +603,8 @@ Public Class Hauptfenster
             COMPortname = cb_COMAuswahl.Text
             Dim s As SerialPort = New SerialPort(COMPortname)
 
-            s.BaudRate = "9600"
-            s.DataBits = "8"
+            s.BaudRate = 9600
+            s.DataBits = 8
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
@@ -638,8 +638,8 @@ Public Class Hauptfenster
             COMPortname = cb_COMAuswahl.Text
             Dim s As SerialPort = New SerialPort(COMPortname)
 
-            s.BaudRate = "9600"
-            s.DataBits = "8"
+            s.BaudRate = 9600
+            s.DataBits = 8
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
@@ -671,8 +671,8 @@ Public Class Hauptfenster
             COMPortname = cb_COMAuswahl.Text
             Dim s As SerialPort = New SerialPort(COMPortname)
 
-            s.BaudRate = "9600"
-            s.DataBits = "8"
+            s.BaudRate = 9600
+            s.DataBits = 8
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
@@ -686,8 +686,8 @@ Public Class Hauptfenster
             COMPortname = cb_COMAuswahl.Text
             Dim s As SerialPort = New SerialPort(COMPortname)
 
-            s.BaudRate = "9600"
-            s.DataBits = "8"
+            s.BaudRate = 9600
+            s.DataBits = 8
             s.Parity = Parity.None
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
