@@ -66,7 +66,7 @@ Public Class Hauptfenster
             s.ReadTimeout = 1000
             s.Write("getDescription" & vbCr)
             Try
-                txt_Version.Text = Format(s.ReadLine, "")
+                txt_Version.Text = s.ReadLine
             Catch timeoutEx As TimeoutException
                 s.Close()
                 MsgBox("The Shaker is not answering. Maybe it is not connected.", vbExclamation)
@@ -91,7 +91,7 @@ Public Class Hauptfenster
             If Not OpenPort(s) Then Return
             ' Sends the setpoint on every change, e.g. 1200 gives "ssts1200"; ThousandsSeparator
             ' only affects the display, not Value.
-            s.Write("ssts" & Format(cb_rpm.Value, "") & vbCr)
+            s.Write("ssts" & cb_rpm.Value & vbCr)
             s.Close()
         End If
     End Sub
@@ -109,14 +109,14 @@ Public Class Hauptfenster
             If Not OpenPort(s) Then Return
 
             ' schön warte selbst grad 1 sek
-            s.Write("setShakeAcceleration" & Format(txt_ACC.Value, "") & vbCr)
+            s.Write("setShakeAcceleration" & txt_ACC.Value & vbCr)
             ' Holds the UI thread and the open port for one second before speed and start follow.
             Thread.Sleep(1000)
 
             ' The button text is the only record of the shaking state; cmd_EOff and the timed
             ' shake test the same literal strings, so renaming the label breaks all three toggles.
             If cmd_son.Text = "Shake Start" Then
-                s.Write("ssts" & Format(cb_rpm.Value, "") & vbCr)
+                s.Write("ssts" & cb_rpm.Value & vbCr)
                 System.Threading.Thread.Sleep(100)
                 s.Write("son" & vbCr)
                 cmd_son.Text = "Shake Stop"
@@ -193,7 +193,7 @@ Public Class Hauptfenster
             s.Write("getSerial" & vbCr)
             Try
                 ' The serial number is shown with a leading "#".
-                txt_Serial.Text = Format("#" & s.ReadLine, "")
+                txt_Serial.Text = "#" & s.ReadLine
                 txt_Serial.Visible = True
 
             Catch timeoutEx As TimeoutException
@@ -374,7 +374,7 @@ Public Class Hauptfenster
             s.ReadTimeout = 1000
             s.Write("reset" & vbCr)
             Try
-                txt_advanced_Answer.Text = Format(s.ReadLine, "")
+                txt_advanced_Answer.Text = s.ReadLine
             Catch timeoutEx As TimeoutException
                 s.Close()
                 MsgBox("The Shaker is not answering. Maybe it is not connected.", vbExclamation)
@@ -420,7 +420,7 @@ Public Class Hauptfenster
             End If
 
             Try
-                txt_advanced_Answer.Text = Format(s.ReadLine, "")
+                txt_advanced_Answer.Text = s.ReadLine
             Catch timeoutEx As TimeoutException
                 s.Close()
                 MsgBox("The Shaker is not answering. Maybe it is not connected.", vbExclamation)
@@ -445,7 +445,7 @@ Public Class Hauptfenster
             ' first reply line is shown.
             s.Write(txt_send_command.Text & vbCr)
             Try
-                txt_advanced_Answer.Text = Format(s.ReadLine, "")
+                txt_advanced_Answer.Text = s.ReadLine
             Catch timeoutEx As TimeoutException
                 s.Close()
                 MsgBox("The Shaker is not answering. Maybe it is not connected.", vbExclamation)
@@ -494,7 +494,7 @@ Public Class Hauptfenster
             s.ReadTimeout = 1000
             s.Write("getErrorList" & vbCr)
             Try
-                txt_advanced_Answer.Text = Format(s.ReadLine, "")
+                txt_advanced_Answer.Text = s.ReadLine
             Catch timeoutEx As TimeoutException
                 s.Close()
                 MsgBox("The Shaker is not answering. Maybe it is not connected.", vbExclamation)
@@ -545,13 +545,13 @@ Public Class Hauptfenster
             ' CommandMode 1 selects the long command and 2 the short "A" form, with the same value
             ' appended.
             If CommandMode = 1 Then
-                s.Write("setShakeAcceleration" & Format(txt_ACC.Value, "") & vbCr)
+                s.Write("setShakeAcceleration" & txt_ACC.Value & vbCr)
             ElseIf CommandMode = 2 Then
-                s.Write("A" & Format(txt_ACC.Value, "") & vbCr)
+                s.Write("A" & txt_ACC.Value & vbCr)
             End If
 
             Try
-                txt_advanced_Answer.Text = Format(s.ReadLine, "")
+                txt_advanced_Answer.Text = s.ReadLine
             Catch timeoutEx As TimeoutException
                 s.Close()
                 MsgBox("The Shaker is not answering. Maybe it is not connected.", vbExclamation)
@@ -574,13 +574,13 @@ Public Class Hauptfenster
             ' A timed shake only starts when continuous shaking is off. Acceleration, speed and
             ' runtime are sent in that order with 100 ms gaps.
             If cmd_son.Text = "Shake Start" Then
-                s.Write("setShakeAcceleration" & Format(txt_ACC.Value, "") & vbCr)
+                s.Write("setShakeAcceleration" & txt_ACC.Value & vbCr)
                 System.Threading.Thread.Sleep(100)
-                s.Write("ssts" & Format(cb_rpm.Value, "") & vbCr)
+                s.Write("ssts" & cb_rpm.Value & vbCr)
                 System.Threading.Thread.Sleep(100)
-                s.Write("shakeOnWithRuntime" & Format(txt_runtime.Text, "") & vbCr)
+                s.Write("shakeOnWithRuntime" & txt_runtime.Text & vbCr)
                 'Warte mit dem nächsten Command bis der Shaker zurück ist. Minimalwartezeit 1.5 Sekunden später. Jetzt müssen wir immer noch 2-3 neue befehle starten.
-                TimerSpeed.Interval = Format((((CDbl(txt_runtime.Text) + txt_ACC.Value * 2) * 1000) + 1500), "")
+                TimerSpeed.Interval = ((CDbl(txt_runtime.Text) + txt_ACC.Value * 2) * 1000) + 1500
                 TimerSpeed.Enabled = True
                 cmd_son.Enabled = False
                 cmd_elmUnlock.Enabled = False
@@ -610,9 +610,9 @@ Public Class Hauptfenster
             s.StopBits = StopBits.One
             If Not OpenPort(s) Then Return
             If CommandMode = 1 Then
-                s.Write("setShakeAcceleration" & Format(txt_ACC.Value, "") & vbCr)
+                s.Write("setShakeAcceleration" & txt_ACC.Value & vbCr)
             ElseIf CommandMode = 2 Then
-                s.Write("A" & Format(txt_ACC.Value, "") & vbCr)
+                s.Write("A" & txt_ACC.Value & vbCr)
             End If
             s.Close()
         End If
@@ -647,7 +647,7 @@ Public Class Hauptfenster
             If cmd_ton.Text = "Temp Start" Then
                 ' The setpoint is sent ×10, e.g. 25 gives "stt250". Setpoint and start are 100 ms
                 ' apart.
-                s.Write("stt" & Format(cb_Temp.Value * 10, "") & vbCr)
+                s.Write("stt" & cb_Temp.Value * 10 & vbCr)
                 System.Threading.Thread.Sleep(100)
                 s.Write("ton" & vbCr)
                 cmd_ton.Text = "Temp Stop"
@@ -677,7 +677,7 @@ Public Class Hauptfenster
             s.Handshake = Handshake.None
             s.StopBits = StopBits.One
             If Not OpenPort(s) Then Return
-            s.Write("stt" & Format(cb_Temp.Value * 10, "") & vbCr)
+            s.Write("stt" & cb_Temp.Value * 10 & vbCr)
             s.Close()
         End If
     End Sub
