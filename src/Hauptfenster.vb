@@ -8,7 +8,7 @@ Imports System.Threading
 ''' </summary>
 Public Class Hauptfenster
     Dim COMPortname As String
-    Dim CommandMode As String
+    Dim CommandMode As Integer
     ''' <summary>
     ''' Opens the port; where it is gone or fails with an I/O error, says so and gives False.
     ''' </summary>
